@@ -74,7 +74,7 @@ Public Class LogManager
 
             Dim logFile As String = getLogFile()
 
-            getLogFileSize = FileLen(logFile)
+            getLogFileSize = My.Computer.FileSystem.GetFileInfo(logFile).Length
         Catch ex As FileNotFoundException
             getLogFileSize = -1
         End Try

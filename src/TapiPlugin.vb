@@ -61,6 +61,43 @@ Public Class TapiPlugin
     Private Declare Function startSpy Lib "TAPIClient.dll" (ByVal pFun As P_Fun, ByRef iMSG As Long) As IntPtr
     Private Declare Function stopSpy Lib "TAPIClient.dll" () As IntPtr
 
+    Public Sub New(ByVal applicationObject As Object)
+        olApp = applicationObject
+        objNameSpace = olApp.GetNamespace("MAPI")
+        iVersi = getVersiAsInt(olApp)
+        If (iVersi <= 11) Then
+            pFindContact = AddressOf findContactOld
+        Else
+            pFindContact = AddressOf findContactNew
+        End If
+        smConfig = New SettingsManager
+        configBox = New ConfigDialog(sLang)
+        aboutBox = New AboutBox(sLang)
+        readConfig()
+        bgWorker = New System.ComponentModel.BackgroundWorker
+        AddHandler bgWorker.DoWork, AddressOf DoBgWork
+        AddHandler CType(olApp, Microsoft.Office.Interop.Outlook.ApplicationEvents_11_Event).AdvancedSearchComplete, AddressOf AdvancedSearchCompleted
+
+        'menu Galrolia
+        cmdBars = olApp.ActiveExplorer.CommandBars
+        cmdGalroliaBar = cmdBars.ActiveMenuBar.Controls.Add(msoControlPopup, , , , True)
+        cmdGalroliaBar.Caption = "Galrolia"
+        objButtConfig = cmdGalroliaBar.Controls.Add(msoControlButton, , , , True)
+        objButtLogs = cmdGalroliaBar.Controls.Add(msoControlButton, , , , True)
+        objButtAbout = cmdGalroliaBar.Controls.Add(msoControlButton, , , , True)
+        If (String.Compare(sLang, "pl-PL") = 0) Then
+            objButtConfig.Caption = My.Resources.Language.configurationPl
+            objButtLogs.Caption = My.Resources.Language.showLogsPl
+        Else
+            objButtConfig.Caption = My.Resources.Language.configurationEng
+            objButtLogs.Caption = My.Resources.Language.showLogEng
+        End If
+        objButtAbout.Caption = "About"
+        AddHandler objButtConfig.Click, AddressOf cmdBarButtConfig_Click
+        AddHandler objButtLogs.Click, AddressOf cmdBarButtLogs_Click
+        AddHandler objButtAbout.Click, AddressOf cmdBarButtAbout_Click
+    End Sub
+
     Public Sub onStart()
         Dim iMSG As Long
         Try
@@ -456,20 +493,24 @@ Public Class TapiPlugin
                 smConfig.saveSettings()
             Else
                 ' On cancel the stored settings are read back to undo changes made in the dialog.
-                smConfig.clearReadColl()
-                smConfig.readSettings()
-                ' The values are applied only when more than 3 entries were read. A missing or
-                ' partial file leaves the controls as they are.
-                If (smConfig.getReadItemCount() > 3) Then
-                    configBox.CheckBoxOC.Checked = smConfig.getValB("OpenContactCard")
-                    configBox.RadioButtonOBC.Checked = smConfig.getValB("OpenBlankCard")
-                    configBox.RadioButtonDN.Checked = smConfig.getValB("DoNothing")
-                    configBox.CheckBoxOJ.Checked = smConfig.getValB("OpenJournalCard")
-                End If
+                readConfig()
             End If
         Catch ex As Exception
             addToLog(ex.ToString())
         End Try
+    End Sub
+
+    Private Sub readConfig()
+        smConfig.clearReadColl()
+        smConfig.readSettings()
+        ' The values are applied only when more than 3 entries were read. A missing or
+        ' partial file leaves the controls as they are.
+        If (smConfig.getReadItemCount() > 3) Then
+            configBox.CheckBoxOC.Checked = smConfig.getValB("OpenContactCard")
+            configBox.RadioButtonOBC.Checked = smConfig.getValB("OpenBlankCard")
+            configBox.RadioButtonDN.Checked = smConfig.getValB("DoNothing")
+            configBox.CheckBoxOJ.Checked = smConfig.getValB("OpenJournalCard")
+        End If
     End Sub
 
     ''' <summary>

@@ -40,8 +40,22 @@ Public Class Host
         Return path.Replace("\"c, IO.Path.DirectorySeparatorChar)
     End Function
 
+    ''' <summary>Runs the action under the culture pl-PL.</summary>
+    Public Shared Sub Polish(ByVal action As Action)
+        Dim culture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("pl-PL")
+        Try
+            action()
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = culture
+        End Try
+    End Sub
+
+    ''' <summary>Reads the log while the add-in may be writing it.</summary>
     Public Shared Function Log() As String
-        Return IO.File.ReadAllText(local(LogManager.getLogFile()))
+        Using reader As New IO.StreamReader(New IO.FileStream(local(LogManager.getLogFile()), IO.FileMode.Open, IO.FileAccess.Read, IO.FileShare.ReadWrite))
+            Return reader.ReadToEnd()
+        End Using
     End Function
 
     Public ReadOnly Property Shown As String

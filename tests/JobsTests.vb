@@ -1,5 +1,3 @@
-Imports System.Globalization
-
 ''' <summary>One test a job of JOBS.md, through Connect as the host loads it.</summary>
 Public Class JobsTests
 
@@ -19,14 +17,11 @@ Public Class JobsTests
         Using host As New Host(lineFile:="")
             Assert.Equal("Galrolia: TAPI|The phone line could not be started." & vbLf & "No TAPI provider was found.", host.Dialogs.Single().Split({vbLf & "Details"}, StringSplitOptions.None)(0).Replace(vbCr, ""))
         End Using
-        Threading.Thread.CurrentThread.CurrentCulture = New CultureInfo("pl-PL")
-        Try
-            Using host As New Host(lineFile:="/no/such/line")
-                Assert.Contains("Nie można otworzyć linii telefonicznej.", host.Dialogs.Single())
-            End Using
-        Finally
-            Threading.Thread.CurrentThread.CurrentCulture = CultureInfo.InvariantCulture
-        End Try
+        Host.Polish(Sub()
+                        Using host As New Host(lineFile:="/no/such/line")
+                            Assert.Contains("Nie można otworzyć linii telefonicznej.", host.Dialogs.Single())
+                        End Using
+                    End Sub)
     End Sub
 
     <Fact>
@@ -88,16 +83,13 @@ Public Class JobsTests
             host.Ring("555")
             Assert.Contains("Journal entry displayed: Phone call: 555", host.Shown)
         End Using
-        Threading.Thread.CurrentThread.CurrentCulture = New CultureInfo("pl-PL")
-        Try
-            Using host As New Host()
-                Assert.Equal({"Konfiguracja", "Pokaż logi", "About"}, host.Menu().Select(Function(b) b.Caption))
-                host.Ring("555")
-                Assert.Contains("Journal entry saved: Rozmowa telefoniczna: 555", host.Shown)
-            End Using
-        Finally
-            Threading.Thread.CurrentThread.CurrentCulture = CultureInfo.InvariantCulture
-        End Try
+        Host.Polish(Sub()
+                        Using host As New Host()
+                            Assert.Equal({"Konfiguracja", "Pokaż logi", "About"}, host.Menu().Select(Function(b) b.Caption))
+                            host.Ring("555")
+                            Assert.Contains("Journal entry saved: Rozmowa telefoniczna: 555", host.Shown)
+                        End Using
+                    End Sub)
     End Sub
 
     <Fact>

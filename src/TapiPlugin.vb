@@ -65,6 +65,7 @@ Public Class TapiPlugin
         olApp = applicationObject
         objNameSpace = olApp.GetNamespace("MAPI")
         iVersi = getVersiAsInt(olApp)
+        ' Outlook 2003 (11) and older get the contact scan of findContactOld.
         If (iVersi <= 11) Then
             pFindContact = AddressOf findContactOld
         Else

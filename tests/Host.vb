@@ -64,13 +64,18 @@ Public Class Host
         End Get
     End Property
 
+    ''' <summary>How many times Outlook showed the text.</summary>
+    Public Function Count(ByVal text As String) As Integer
+        Return Shown.Split({text}, StringSplitOptions.None).Length - 1
+    End Function
+
     ''' <summary>Writes an event to the line and waits until the add-in has logged it, and for a ring also written its journal entry.</summary>
     Public Sub Ring(ByVal text As String)
         Dim logged As Integer = Log().Length
-        Dim saved As Integer = Shown.Split({"Journal entry saved"}, StringSplitOptions.None).Length
+        Dim saved As Integer = Count("Journal entry saved")
         IO.File.AppendAllText(Line, text & vbLf)
         Dim deadline As Date = Date.Now.AddSeconds(10)
-        While Date.Now < deadline AndAlso (Log().Length = logged OrElse (Not text.Contains(" ") AndAlso Shown.Split({"Journal entry saved"}, StringSplitOptions.None).Length = saved))
+        While Date.Now < deadline AndAlso (Log().Length = logged OrElse (Not text.Contains(" ") AndAlso Count("Journal entry saved") = saved))
             Threading.Thread.Sleep(50)
         End While
         ' the worker is free again once its completion has been handed on

@@ -15,7 +15,7 @@ Public Class JobsTests
     <Fact>
     Public Sub LineThatCannotStart_ShowsItsMessage_InEnglishOrPolish()
         Using host As New Host(lineFile:="")
-            Assert.Equal("Galrolia: TAPI|The phone line could not be started." & vbLf & "No TAPI provider was found.", host.Dialogs.Single().Split({vbLf & "Details"}, StringSplitOptions.None)(0).Replace(vbCr, ""))
+            Assert.StartsWith("Galrolia: TAPI|The phone line could not be started." & vbCrLf & "No TAPI provider was found." & vbCrLf & "Details are in the log file.", host.Dialogs.Single())
         End Using
         Host.Polish(Sub()
                         Using host As New Host(lineFile:="/no/such/line")
@@ -30,6 +30,7 @@ Public Class JobsTests
             host.Ring("601234567")
             Assert.Contains("Contact displayed: Jan Kowalski; MobileTelephoneNumber +48601234567", host.Shown)
             host.Ring("1234567")
+            Assert.Equal(2, host.Count("Contact displayed: Jan Kowalski"))
             Assert.Contains("Contact displayed: Anna Nowak; BusinessTelephoneNumber 221234567", host.Shown)
             host.Ring("100")
             Assert.Contains("Contact displayed: Front Desk; PrimaryTelephoneNumber 100", host.Shown)
@@ -54,10 +55,9 @@ Public Class JobsTests
         Using host As New Host()
             host.Ring("555")
             host.Ring("555")
-            Dim cards = host.Shown.Split({vbLf}, StringSplitOptions.RemoveEmptyEntries).Where(Function(l) l.StartsWith("Contact displayed")).ToList()
-            Assert.Equal(2, cards.Count)
-            Assert.Equal(cards(0), cards(1))
-            Assert.EndsWith("; BusinessTelephoneNumber 555", cards(0).TrimEnd())
+            Dim card As String = host.Shown.Split({vbLf}, StringSplitOptions.None).First()
+            Assert.EndsWith("; BusinessTelephoneNumber 555", card)
+            Assert.Equal(2, host.Count(card))
             host.Answer = Sub(dialog)
                               Host.Find(Of RadioButton)(dialog, "RadioButtonDN").Checked = True
                               dialog.AcceptButton.PerformClick()
@@ -65,7 +65,7 @@ Public Class JobsTests
             host.Click("Configuration")
             host.Ring("556")
             Assert.Contains(Ring & "556", host.Shown)
-            Assert.DoesNotContain("556", String.Join("", host.Shown.Split({vbLf}, StringSplitOptions.None).Where(Function(l) l.StartsWith("Contact"))))
+            Assert.Equal(2, host.Count("Contact displayed"))
         End Using
     End Sub
 

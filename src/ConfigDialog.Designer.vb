@@ -117,6 +117,7 @@ Partial Class ConfigDialog
         '
         Me.GroupBoxCNF.Controls.Add(Me.RadioButtonDN)
         Me.GroupBoxCNF.Controls.Add(Me.RadioButtonOBC)
+        Me.GroupBoxCNF.Enabled = False
         Me.GroupBoxCNF.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(238, Byte))
         Me.GroupBoxCNF.ForeColor = System.Drawing.SystemColors.ControlText
         Me.GroupBoxCNF.Location = New System.Drawing.Point(70, 53)

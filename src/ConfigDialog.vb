@@ -54,8 +54,8 @@ Public Class ConfigDialog
 
     ''' <summary>
     ''' The not-found choice applies only when the contact card is opened, so the group box follows
-    ''' CheckBoxOC. This runs only when the check state changes, so the designer's initial state
-    ''' does not trigger it.
+    ''' CheckBoxOC. This runs only when the check state changes, so the designer starts the group
+    ''' box disabled, as CheckBoxOC starts unchecked.
     ''' </summary>
     Private Sub CheckBox1_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles CheckBoxOC.CheckedChanged
 

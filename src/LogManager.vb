@@ -58,10 +58,11 @@ Public Class LogManager
                         & vbCrLf)
             sw.Flush()
             sw.Close()
-            mutex.ReleaseMutex()
 
         Catch exc As IOException
             MsgBox(exc.ToString())
+        Finally
+            mutex.ReleaseMutex()
         End Try
 
     End Sub

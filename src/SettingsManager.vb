@@ -44,7 +44,7 @@ Public Class SettingsManager
     ''' If file not found default embedded settings are applied.
     ''' </summary>
     Public Sub readSettings()
-        ' I/O errors other than a missing file are only logged, leaving the read collection empty.
+        ' I/O errors other than a missing file, and a malformed file, are only logged.
         Try
 
             Try
@@ -69,6 +69,8 @@ Public Class SettingsManager
 
         Catch e As IOException
             LogManager.addToLog(e.ToString)
+        Catch e As XmlException
+            LogManager.addToLog(e.ToString)
         End Try
     End Sub
     Public Function getValS(ByVal Key As String) As String
@@ -79,7 +81,8 @@ Public Class SettingsManager
         Return "-1"
     End Function
     Public Function getValB(ByVal Key As String) As Boolean
-        Return Convert.ToBoolean(getValS(Key))
+        ' The placeholder "-1" of a setting that is not loaded reads as False.
+        Return getValS(Key) <> "-1" AndAlso Convert.ToBoolean(getValS(Key))
     End Function
     Public Function getReadItemCount() As Integer
         Return asKeyValRead.Count
@@ -99,21 +102,21 @@ Public Class SettingsManager
     Private Sub read(ByVal sPath As String)
 
 
-        Dim reader As XmlTextReader = New XmlTextReader(sPath)
-        reader.XmlResolver = Nothing
-        reader.MoveToContent()
+        Using reader As XmlTextReader = New XmlTextReader(sPath)
+            reader.XmlResolver = Nothing
+            reader.MoveToContent()
 
-        ' Each pass consumes one element as start tag, text and end tag. The closing root tag also
-        ' passes through once, adding an empty "Param" entry.
-        While reader.Read()
-            Dim name As String = reader.Name
-            reader.Read()
-            Dim val As String = reader.Value
-            asKeyValRead.Add(val, name)
-            reader.Read()
+            ' Each pass consumes one element as start tag, text and end tag. The closing root tag
+            ' also passes through once, adding an empty "Param" entry.
+            While reader.Read()
+                Dim name As String = reader.Name
+                reader.Read()
+                Dim val As String = reader.Value
+                asKeyValRead.Add(val, name)
+                reader.Read()
 
-        End While
-        reader.Close()
+            End While
+        End Using
     End Sub
     Private Sub read(ByVal xmlTextReader As TextReader)
 

@@ -31,6 +31,7 @@ Public Class TapiPlugin
     Private Shared olJournalItem As Object = 4
     Private Shared olFolderContacts As Object = 10
     Private Shared olContactItem As Object = 2
+    Private Shared olContact As Object = 40
 
     Private bgWorker As System.ComponentModel.BackgroundWorker 'bg pracujący w tle
     ''' <summary>
@@ -245,10 +246,12 @@ Public Class TapiPlugin
             iCount = objContacts.Items.Count
 
             ' Outlook collections are indexed from 1. The loop stops at the first contact with a
-            ' matching number. An exception is logged and leaves the result False unless a match
-            ' was already shown.
+            ' matching number. Other items, such as contact groups, have no numbers and are
+            ' skipped. An exception is logged and leaves the result False unless a match was
+            ' already shown.
             For ifind = 1 To iCount
                 objContact = objContacts.Items.Item(ifind)
+                If (objContact.Class <> olContact) Then Continue For
                 If (matchNumbers(objContact.AssistantTelephoneNumber, sNr)) Or
                 (matchNumbers(objContact.Business2TelephoneNumber, sNr)) Or
                 (matchNumbers(objContact.BusinessTelephoneNumber, sNr)) Or
@@ -439,9 +442,10 @@ Public Class TapiPlugin
                 ' waiting on Outlook.
                 bgWorker.RunWorkerAsync(sNr)
             End If
-            Runtime.InteropServices.Marshal.FreeBSTR(psNr)
         Catch ex As Exception
             addToLog(ex.ToString())
+        Finally
+            Runtime.InteropServices.Marshal.FreeBSTR(psNr)
         End Try
     End Sub 'funkcja zwrotna z DLL
 

@@ -7,8 +7,8 @@
 Public Class Host
     Implements IDisposable
 
-    Public Const Contacts As String = "FullName,MobileTelephoneNumber,BusinessTelephoneNumber,PrimaryTelephoneNumber" & vbLf &
-        "Jan Kowalski,+48601234567,," & vbLf & "Anna Nowak,,221234567," & vbLf & "Front Desk,,,100" & vbLf & "Old Office,,,991234"
+    Public Const Contacts As String = "FullName,MobileTelephoneNumber,BusinessTelephoneNumber,PrimaryTelephoneNumber,DLName" & vbLf &
+        ",,,,Family" & vbLf & "Jan Kowalski,+48601234567,," & vbLf & "Anna Nowak,,221234567," & vbLf & "Front Desk,,,100" & vbLf & "Old Office,,,991234"
     Public Shared ReadOnly Line As String = IO.Path.GetFullPath("line.txt")
     Public Shared ReadOnly Settings As String = local(LogManager.getDirPath() & "\Cfg_OutlookPlugin_Galrolia.xml")
 
@@ -22,7 +22,8 @@ Public Class Host
     Private custom As Array = New Object() {}
 
     ''' <param name="settings">The settings file to start with; without it there is none.</param>
-    Public Sub New(Optional ByVal version As String = "16.0.0.0", Optional ByVal lineFile As String = Nothing, Optional ByVal settings As String = Nothing)
+    ''' <param name="afterStartup">Enables the add-in in an Outlook already started, which calls no OnStartupComplete.</param>
+    Public Sub New(Optional ByVal version As String = "16.0.0.0", Optional ByVal lineFile As String = Nothing, Optional ByVal settings As String = Nothing, Optional ByVal afterStartup As Boolean = False)
         If settings Is Nothing Then IO.File.Delete(Host.Settings) Else IO.File.WriteAllText(Host.Settings, settings)
         IO.File.WriteAllText(Line, "")
         Environment.SetEnvironmentVariable("TAPICLIENT_LINE", If(lineFile, Line))
@@ -31,8 +32,8 @@ Public Class Host
         Console.SetOut(IO.TextWriter.Synchronized(output))
         App = New Outlook.Application(file, version)
         Answering(Sub()
-                      AddIn.OnConnection(App, Extensibility.ext_ConnectMode.ext_cm_Startup, Nothing, custom)
-                      AddIn.OnStartupComplete(custom)
+                      AddIn.OnConnection(App, If(afterStartup, Extensibility.ext_ConnectMode.ext_cm_AfterStartup, Extensibility.ext_ConnectMode.ext_cm_Startup), Nothing, custom)
+                      If Not afterStartup Then AddIn.OnStartupComplete(custom)
                   End Sub)
     End Sub
 

@@ -10,6 +10,10 @@ Public Class JobsTests
             Assert.Contains("TAPIClient: line open", Host.Log())
             Assert.Empty(host.Dialogs)
         End Using
+        Using host As New Host(afterStartup:=True)
+            host.Ring("601234567")
+            Assert.Contains(Ring & "601234567", host.Shown)
+        End Using
     End Sub
 
     <Fact>
@@ -136,6 +140,7 @@ Public Class JobsTests
             Assert.Contains("Contact displayed: (new card", host.Shown)
             Assert.DoesNotContain("Journal entry displayed", host.Shown)
         End Using
+        Assert.False(New SettingsManager().getValB("OpenContactCard"))
         Using host As New Host(settings:="<Param><OpenContactCard>False</OpenContactCard><OpenBlankCard>True</OpenBlankCard><DoNothing>False</DoNothing><OpenJournalCard>True</OpenJournalCard></Param>")
             host.Ring("555")
             Assert.DoesNotContain("Contact displayed", host.Shown)
@@ -177,6 +182,13 @@ Public Class JobsTests
         Assert.Matches("^File created At: \r\n.+\r\n\r\n\r?\n# At:.+\r\nafter rotation\r\n\r?\n$", IO.File.ReadAllText(file))
         LogManager.addToLog("next")
         Assert.Matches("after rotation\r\n\r?\n# At:.+\r\nnext\r\n\r?\n$", IO.File.ReadAllText(file))
+        Using host As New Host()
+            Using lock As New IO.FileStream(file, IO.FileMode.Open, IO.FileAccess.Read, IO.FileShare.None)
+                host.Answering(Sub() LogManager.addToLog("while locked"))
+            End Using
+            Assert.Contains("IOException", host.Dialogs.Single())
+            Assert.True(Task.Run(Sub() LogManager.addToLog("after the lock")).Wait(5000))
+        End Using
     End Sub
 
     <Fact>

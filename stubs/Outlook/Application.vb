@@ -11,17 +11,25 @@ Public Class Application
     Private ReadOnly session As New [NameSpace]
     Public ReadOnly Property Version As String
 
-    ''' <summary>Loads the contacts from a CSV file whose header names the contact properties.</summary>
+    ''' <summary>
+    ''' Loads the contacts from a CSV file whose header names the contact properties; a row with a
+    ''' DLName is a contact group of that name.
+    ''' </summary>
     Public Sub New(ByVal contactsFile As String, ByVal version As String)
         Me.Version = version
         If contactsFile Is Nothing Then Return
         Dim lines As String() = IO.File.ReadAllLines(contactsFile)
         Dim fields As String() = lines(0).Split(","c)
+        Dim group As Integer = Array.IndexOf(fields, "DLName")
         For Each line In lines.Skip(1)
-            Dim contact As New ContactItem(session.Contacts)
             Dim values As String() = line.Split(","c)
+            If group >= 0 AndAlso group < values.Length AndAlso values(group) <> "" Then
+                session.Contacts.Items.Add(New DistListItem With {.DLName = values(group)})
+                Continue For
+            End If
+            Dim contact As New ContactItem(session.Contacts)
             For i As Integer = 0 To Math.Min(fields.Length, values.Length) - 1
-                CallByName(contact, fields(i), CallType.Let, values(i))
+                If i <> group Then CallByName(contact, fields(i), CallType.Let, values(i))
             Next
             contact.Save()
         Next
@@ -126,11 +134,11 @@ Public Class Items
     ''' <summary>
     ''' The items that the filter finds: its "[Property] = 'n'" conditions match exactly, its
     ''' "dasl like '%n'" conditions match the end; an empty property matches nothing, and any
-    ''' condition is enough. A doubled quote reads as one.
+    ''' condition is enough. A doubled quote reads as one. A contact group has no phone numbers.
     ''' </summary>
     Friend Function Where(ByVal filter As String) As Items
         Dim found As New Items
-        For Each entry In list
+        For Each entry In list.OfType(Of ContactItem)
             For Each m As Match In condition.Matches(filter)
                 Dim name As String = m.Groups(1).Value
                 If Not m.Groups(1).Success AndAlso Not dasl.TryGetValue(m.Groups(2).Value, name) Then Continue For

@@ -1,5 +1,5 @@
-' Stand-in for Outlook's contact and journal items: what Outlook would show of them, when the
-' add-in displays or saves them, goes to standard output, a line each.
+' Stand-in for Outlook's contact, contact group and journal items: what Outlook would show of
+' them, when the add-in displays or saves them, goes to standard output, a line each.
 
 Public Class ContactItem
     Private Shared ReadOnly phones As String() = {"AssistantTelephoneNumber", "Business2TelephoneNumber", "BusinessTelephoneNumber", "CallbackTelephoneNumber", "CarTelephoneNumber", "CompanyMainTelephoneNumber", "Home2TelephoneNumber", "HomeTelephoneNumber", "MobileTelephoneNumber", "OtherTelephoneNumber", "PrimaryTelephoneNumber", "RadioTelephoneNumber"}
@@ -22,6 +22,8 @@ Public Class ContactItem
     Public Property PrimaryTelephoneNumber As String = ""
     Public Property RadioTelephoneNumber As String = ""
     Public Property Saved As Boolean
+    ''' <summary>40, olContact.</summary>
+    Public ReadOnly Property [Class] As Integer = 40
 
     Public Sub New(ByVal folder As Folder)
         Me.folder = folder
@@ -36,6 +38,12 @@ Public Class ContactItem
         folder.Items.Add(Me)
         Saved = True
     End Sub
+End Class
+
+Public Class DistListItem
+    Public Property DLName As String
+    ''' <summary>69, olDistributionList.</summary>
+    Public ReadOnly Property [Class] As Integer = 69
 End Class
 
 Public Class JournalItem

@@ -56,7 +56,7 @@ Public Class TapiPlugin
     Private configBox As ConfigDialog 'konfiguracja
     Private smConfig As SettingsManager 'zarzadca plikow ustawien
     Private sLang As String = System.Globalization.CultureInfo.CurrentCulture.Name 'Lang 
-    Private iVersi As Integer 'wersja outlooka
+    Private iVersion As Integer 'wersja outlooka
 
     'Plik DLL
     Private Declare Function startSpy Lib "TAPIClient.dll" (ByVal pFun As P_Fun, ByRef iMSG As Long) As IntPtr
@@ -65,9 +65,9 @@ Public Class TapiPlugin
     Public Sub New(ByVal applicationObject As Object)
         olApp = applicationObject
         objNameSpace = olApp.GetNamespace("MAPI")
-        iVersi = getVersiAsInt(olApp)
+        iVersion = getVersionAsInt(olApp)
         ' Outlook 2003 (11) and older get the contact scan of findContactOld.
-        If (iVersi <= 11) Then
+        If (iVersion <= 11) Then
             pFindContact = AddressOf findContactOld
         Else
             pFindContact = AddressOf findContactNew
@@ -203,23 +203,23 @@ Public Class TapiPlugin
     ''' equal the end of the longer one, so "123456" matches "48123456" (startidx = 8 - 6 = 2). Null
     ''' or empty input never matches.
     ''' </summary>
-    Private Function matchNumbers(ByVal sBaseNumer As String, ByVal sMatchedNumger As String) As Boolean
+    Private Function matchNumbers(ByVal sBaseNumber As String, ByVal sMatchedNumber As String) As Boolean
         Dim ifind As Boolean = False
-        If Not (String.IsNullOrEmpty(sBaseNumer) Or String.IsNullOrEmpty(sMatchedNumger)) Then
-            If (sBaseNumer.Length < 5 Or sMatchedNumger.Length < 5) Then
-                If (sBaseNumer = sMatchedNumger) Then
+        If Not (String.IsNullOrEmpty(sBaseNumber) Or String.IsNullOrEmpty(sMatchedNumber)) Then
+            If (sBaseNumber.Length < 5 Or sMatchedNumber.Length < 5) Then
+                If (sBaseNumber = sMatchedNumber) Then
                     ifind = True
                 End If
             Else
                 Dim startidx As Integer
                 Dim sNrA As String
                 Dim sNrB As String
-                If (sBaseNumer.Length > sMatchedNumger.Length) Then
-                    sNrB = sMatchedNumger
-                    sNrA = sBaseNumer
+                If (sBaseNumber.Length > sMatchedNumber.Length) Then
+                    sNrB = sMatchedNumber
+                    sNrA = sBaseNumber
                 Else
-                    sNrB = sBaseNumer
-                    sNrA = sMatchedNumger
+                    sNrB = sBaseNumber
+                    sNrA = sMatchedNumber
                 End If
                 startidx = sNrA.Length - sNrB.Length
                 ifind = True
@@ -238,7 +238,7 @@ Public Class TapiPlugin
     Private Function findContactOld(ByVal sNr As String) As Boolean
         'outlook 2003 - nie tracony do wycinka!!!
         Dim iCount As Integer
-        Dim ifind As Integer
+        Dim idx As Integer
         addToLog("findContactOld")
         objContacts = objNameSpace.GetDefaultFolder(olFolderContacts)
         findContactOld = False
@@ -249,8 +249,8 @@ Public Class TapiPlugin
             ' matching number. Other items, such as contact groups, have no numbers and are
             ' skipped. An exception is logged and leaves the result False unless a match was
             ' already shown.
-            For ifind = 1 To iCount
-                objContact = objContacts.Items.Item(ifind)
+            For idx = 1 To iCount
+                objContact = objContacts.Items.Item(idx)
                 If (objContact.Class <> olContact) Then Continue For
                 If (matchNumbers(objContact.AssistantTelephoneNumber, sNr)) Or
                 (matchNumbers(objContact.Business2TelephoneNumber, sNr)) Or
@@ -268,7 +268,7 @@ Public Class TapiPlugin
                     objContact.Display()
                     Exit For
                 End If
-            Next ifind
+            Next idx
         Catch ex As Exception
             addToLog(ex.ToString())
         End Try
@@ -311,8 +311,8 @@ Public Class TapiPlugin
         Dim sFind As String
         Dim sFilter As String
         Dim oSearchObject As Object
-        Dim iResults As Object
-        Dim ifind As Object
+        Dim oResults As Object
+        Dim idx As Integer
         Dim ifound As Boolean = False
 
         Dim objContacts As Object = objNameSpace.GetDefaultFolder(olFolderContacts)
@@ -347,12 +347,12 @@ Public Class TapiPlugin
             ' still read, so a search that has not finished may return fewer items or none.
             adSearchCompleted.WaitOne(1000)
             If (oSearchObject Is Nothing = False) Then
-                iResults = oSearchObject.Results()
+                oResults = oSearchObject.Results()
                 ' Results are indexed from 1. Every hit is displayed, not only the first.
-                For ifind = 1 To iResults.Count
+                For idx = 1 To oResults.Count
                     ifound = True
-                    iResults.Item(ifind).Display()
-                Next ifind
+                    oResults.Item(idx).Display()
+                Next idx
             End If
         Catch ex As Exception
             addToLog(ex.ToString())
@@ -522,12 +522,12 @@ Public Class TapiPlugin
     ''' The first two characters of the version are kept and the dot is removed, e.g. "16.0.4266"
     ''' gives "16" = 16 and "9.0" gives "9." then 9.
     ''' </summary>
-    Private Function getVersiAsInt(ByVal oApplica As Object) As Integer
-        Dim sVersi As String = oApplica.Version
-        sVersi = sVersi(0) + sVersi(1)
-        sVersi = sVersi.Replace(".", "")
+    Private Function getVersionAsInt(ByVal oApplication As Object) As Integer
+        Dim sVersion As String = oApplication.Version
+        sVersion = sVersion(0) + sVersion(1)
+        sVersion = sVersion.Replace(".", "")
 
-        Return CInt(Val(sVersi))
+        Return CInt(Val(sVersion))
     End Function
 
 End Class

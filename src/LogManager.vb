@@ -73,9 +73,7 @@ Public Class LogManager
     Public Shared Function getLogFileSize() As Long
         Try
 
-            Dim logFile As String = getLogFile()
-
-            getLogFileSize = My.Computer.FileSystem.GetFileInfo(logFile).Length
+            getLogFileSize = My.Computer.FileSystem.GetFileInfo(getLogFile()).Length
         Catch ex As FileNotFoundException
             getLogFileSize = -1
         End Try

@@ -110,8 +110,7 @@ Public Class TapiPlugin
             ' iMSG receives the start status. Only the error codes below show a message, and
             ' MSG_SUCCES shows nothing.
             Dim ptr As IntPtr = startSpy(pCallback, iMSG)
-            Dim s As String = Runtime.InteropServices.Marshal.PtrToStringAuto(ptr)
-            addToLog(s)
+            addToLog(Runtime.InteropServices.Marshal.PtrToStringAuto(ptr))
             ' Polish text is used only when the culture name is exactly "pl-PL". Every other
             ' culture gets English.
             If (String.Compare(sLang, "pl-PL") = 0) Then
@@ -172,8 +171,7 @@ Public Class TapiPlugin
         Try
             ' stopSpy runs before bgWorker is disposed because callBackFun uses bgWorker.
             Dim ptr As IntPtr = stopSpy()
-            Dim s As String = Runtime.InteropServices.Marshal.PtrToStringAuto(ptr)
-            addToLog(s)
+            addToLog(Runtime.InteropServices.Marshal.PtrToStringAuto(ptr))
             lNotSavedContacts.Clear()
             configBox.Dispose()
             aboutBox.Dispose()

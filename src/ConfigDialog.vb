@@ -57,7 +57,7 @@ Public Class ConfigDialog
     ''' CheckBoxOC. This runs only when the check state changes, so the designer starts the group
     ''' box disabled, as CheckBoxOC starts unchecked.
     ''' </summary>
-    Private Sub CheckBox1_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles CheckBoxOC.CheckedChanged
+    Private Sub CheckBoxOC_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles CheckBoxOC.CheckedChanged
 
         If CType(sender, CheckBox).Checked = False Then
             Me.GroupBoxCNF.Enabled = False

@@ -1,5 +1,5 @@
-''' <summary>One test a job of JOBS.md, through Connect as the host loads it.</summary>
-Public Class JobsTests
+''' <summary>What the add-in does, through Connect as the host loads it.</summary>
+Public Class AddInTests
 
     Private Const Ring As String = "Journal entry saved: Phone call: "
 
